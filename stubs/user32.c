@@ -14,7 +14,7 @@ int SystemParametersInfo(int uAction, int uParam, const char *lpvParam, int fuWi
         snprintf(path, sizeof path, "%s/.config/stubs.log", getenv("HOME"));
     FILE *log = fopen(path, "a");
     if (log) {
-        fprintf(log, "SystemParametersInfo %d %d %s %d\n", uAction, uParam, lpvParam ? lpvParam : "", fuWinIni);
+        fprintf(log, "SystemParametersInfo %d %d %s %d\n", uAction, uParam, lpvParam, fuWinIni);
         fclose(log);
     }
     return 1;

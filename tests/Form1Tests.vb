@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' One class, so that the forms and XDG_CONFIG_HOME are never used by two tests at once.
 Public Class Form1Tests
     Implements IDisposable
@@ -34,7 +32,7 @@ Public Class Form1Tests
             If File.Exists(log) AndAlso File.ReadAllLines(log).Contains(lastLine) Then Exit For
             Threading.Thread.Sleep(100)
         Next
-        Return File.ReadAllLines(log).Select(Function(line) line.Trim()).ToArray()
+        Return File.ReadAllLines(log)
     End Function
 
     Private Sub RaiseMouse(control As Control, method As String)
