@@ -25,10 +25,11 @@ Public Class Form1
 
     Private Sub btnApply_Click(sender As Object, e As EventArgs) Handles btnApply.Click
         Try
-            ' Explorer is force-closed before the Themes files are touched and restarted only at
-            ' the end. Any exception after this leaves it closed until "Start Explorer" is used.
+            ' Explorer is force-closed before the Themes files are touched and restarted at the
+            ' end, or in the Catch below when anything fails.
             Process.Start("taskkill", "-im explorer.exe -f").WaitForExit()
             lblStatus.Text = "Applying wallpaper..."
+            lblStatus.Refresh()
             Thread.Sleep(2000)
 
             Dim appDataPath As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
@@ -43,7 +44,7 @@ Public Class Form1
             Dim imageName As String = ""
 
             ' Each item added in Form1_Load needs a matching Case here. Otherwise imageName stays
-            ' "", File.Copy fails on the images folder and Explorer is not restarted.
+            ' "" and File.Copy fails on the images folder.
             Select Case selectedBackground
                 Case "Sunset" : imageName = "sunset.jpg"
                 Case "HTSJ Way" : imageName = "htsjway.jpg"
@@ -62,12 +63,19 @@ Public Class Form1
             File.Copy(sourceImagePath, newWallpaperPath, True)
             ' The flags write the setting to the user profile and broadcast the change to running
             ' windows.
-            SystemParametersInfo(SPI_SETDESKWALLPAPER, 0, newWallpaperPath, SPIF_UPDATEINIFILE Or SPIF_SENDCHANGE)
+            If Not SystemParametersInfo(SPI_SETDESKWALLPAPER, 0, newWallpaperPath, SPIF_UPDATEINIFILE Or SPIF_SENDCHANGE) Then
+                Throw New ComponentModel.Win32Exception()
+            End If
 
             lblStatus.Text = "Wallpaper applied!"
             Process.Start("explorer.exe")
         Catch ex As Exception
             lblStatus.Text = "Error: " & ex.Message
+            ' A failed restart is not reported over the first error; "Start Explorer" shows it.
+            Try
+                Process.Start("explorer.exe")
+            Catch
+            End Try
         End Try
     End Sub
 

@@ -100,9 +100,10 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub ApplyWithoutAThemesFolderShowsTheError()
+    Public Sub ApplyWithoutAThemesFolderShowsTheErrorAndRestartsExplorer()
         CType(Find("btnApply"), Button).PerformClick()
         Assert.StartsWith("Error: ", Find("lblStatus").Text)
+        Assert.Equal({"taskkill -im explorer.exe -f", "explorer.exe"}, WaitForLog("explorer.exe"))
     End Sub
 
     <Fact>
